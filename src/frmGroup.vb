@@ -129,7 +129,6 @@ Public Class frmGroup
 
             ' The hidden groupID column carries each row's id for the edit and delete clicks.
             Dim txtgroupid As New DataGridViewTextBoxColumn
-            txtgroupid.Width = 0
             txtgroupid.Visible = False
             txtgroupid.HeaderText = "ID"
             txtgroupid.Name = "groupID"

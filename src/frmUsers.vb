@@ -264,7 +264,6 @@ Public Class frmUsers
 
 
             Dim Col99 As New DataGridViewTextBoxColumn
-            Col99.Width = 0
             Col99.Visible = False
             Col99.HeaderText = "ID"
             Col99.Name = "UserID"
@@ -397,7 +396,6 @@ Public Class frmUsers
             .Columns.Add(col15)
 
             Dim col16 As New DataGridViewTextBoxColumn
-            col16.Width = 0
             col16.Visible = False
             col16.HeaderText = "ownerid"
             col16.Name = "ownerid"
