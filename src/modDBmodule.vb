@@ -104,6 +104,7 @@ Module modDBmodule
             SetRS(rs, "Select contactnos from sentnumbers where userid=" & rsgroupnumbers.Fields("userid").Value & " AND campaignid=" & rsgroupnumbers.Fields("campaignid").Value & " AND ownerid=" & rsgroupnumbers.Fields("ownerid").Value & " AND groupid=" & rsgroupnumbers.Fields("groupid").Value & "  AND senton = #" & rsgroupnumbers.Fields("SentOn").Value & "# AND (Status IS NULL OR Status = 0) ")
             If rs.EOF = False Then
                 wanumbers = "["
+                count = 0
                 Do Until rs.EOF
                     wanumbers = wanumbers & """"
                     wanumbers = wanumbers & rs.Fields("contactnos").Value

@@ -34,6 +34,13 @@ Public Module TestKit
         Assert.True(SignIn({url, "owner"}))
     End Sub
 
+    Public Function Shown(Of T As {Form, New})() As T
+        Dim f As New T
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
     ' The field of the first row, or Nothing when there is no row.
     Public Function Value(ByVal sql As String, ByVal field As String) As Object
         Dim rs As New ADODB.Recordset
