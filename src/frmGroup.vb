@@ -115,6 +115,7 @@ Public Class frmGroup
             .ScrollBars = ScrollBars.Vertical
             .EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+            ' Columns that keep their own width size to AllCells: Mono's Fill sizing leaves ColumnHeader columns out and pushes them out of view.
             .RowHeadersVisible = False
             .AllowUserToResizeRows = False
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
@@ -144,7 +145,7 @@ Public Class frmGroup
             ImgCol.HeaderText = "Edit"
             ImgCol.Name = "Edit"
             ImgCol.Image = imgEdit.Image
-            ImgCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+            ImgCol.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .Columns.Add(ImgCol)
 
             Dim ImgCol1 As New DataGridViewImageColumn
@@ -152,7 +153,7 @@ Public Class frmGroup
             ImgCol1.HeaderText = "Del"
             ImgCol1.Name = "Del"
             ImgCol1.Image = imgDelete.Image
-            ImgCol1.AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+            ImgCol1.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .Columns.Add(ImgCol1)
 
             .ColumnHeadersDefaultCellStyle.BackColor = Color.FromArgb(22, 181, 214)

@@ -248,6 +248,7 @@ Public Class frmUsers
             .ScrollBars = ScrollBars.Vertical
             .EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+            ' Columns that keep their own width size to AllCells: Mono's Fill sizing leaves ColumnHeader columns out and pushes them out of view.
             .RowHeadersVisible = False
             .AllowUserToResizeRows = False
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
@@ -346,7 +347,7 @@ Public Class frmUsers
             col9.HeaderText = "Edit"
             col9.Name = "Edit"
             col9.Image = imgEdit.Image
-            col9.AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+            col9.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .Columns.Add(col9)
 
             Dim col10 As DataGridViewImageColumn = New DataGridViewImageColumn()
@@ -354,7 +355,7 @@ Public Class frmUsers
             col10.HeaderText = "Del"
             col10.Name = "Del"
             col10.Image = imgDelete.Image
-            col10.AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+            col10.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .Columns.Add(col10)
 
             Dim col11 As DataGridViewImageColumn = New DataGridViewImageColumn()
@@ -362,14 +363,14 @@ Public Class frmUsers
             col11.HeaderText = "Recharge"
             col11.Name = "Recharge"
             col11.Image = imgPlus.Image
-            col11.AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+            col11.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .Columns.Add(col11)
 
             Dim Col12 As New DataGridViewTextBoxColumn
             Col12.Width = 80
             Col12.HeaderText = "Campaign"
             Col12.Name = "campaignname"
-            Col12.AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+            Col12.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .Columns.Add(Col12)
 
             Dim col13 As DataGridViewImageColumn = New DataGridViewImageColumn()
@@ -377,14 +378,14 @@ Public Class frmUsers
             col13.HeaderText = "Set"
             col13.Name = "Campaignid"
             col13.Image = imgDetails.Image
-            col13.AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+            col13.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .Columns.Add(col13)
 
             Dim Col14 As New DataGridViewTextBoxColumn
             Col14.Width = 80
             Col14.HeaderText = "Group"
             Col14.Name = "groupname"
-            Col14.AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+            Col14.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .Columns.Add(Col14)
 
             Dim col15 As DataGridViewImageColumn = New DataGridViewImageColumn()
@@ -392,7 +393,7 @@ Public Class frmUsers
             col15.HeaderText = "Set"
             col15.Name = "groupid"
             col15.Image = imgDetails.Image
-            col15.AutoSizeMode = DataGridViewAutoSizeColumnMode.ColumnHeader
+            col15.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .Columns.Add(col15)
 
             Dim col16 As New DataGridViewTextBoxColumn
