@@ -20,7 +20,7 @@ Public Class frmGroup
 
         Dim str As String
         If Val(txtGroupID.Text) = 0 Then
-            str = GetHttpResponse(vDomain & "/index.php?addgroup=addgroup&groupname=" & txtGroupName.Text & "&userid=" & vUserID)
+            str = GetHttpResponse(vDomain & "/index.php?addgroup=addgroup&groupname=" & Uri.EscapeDataString(txtGroupName.Text) & "&userid=" & vUserID)
             ' The add reply is read as the new group id: "17" gives Val 17, which is stored as
             ' groupid, while a non-numeric reply gives 0 and nothing is stored.
             If Val(str) > 0 Then
@@ -31,12 +31,13 @@ Public Class frmGroup
                 adoRs.Fields("groupid").Value = Val(str)
                 adoRs.Fields("groupname").Value = txtGroupName.Text
                 adoRs.Update()
+                adoRs.Close()
 
                 clrtxt()
                 LoadGrid()
             End If
         Else
-            str = GetHttpResponse(vDomain & "/index.php?updategroup=updategroup&groupname=" & txtGroupName.Text & "&groupid=" & txtGroupID.Text)
+            str = GetHttpResponse(vDomain & "/index.php?updategroup=updategroup&groupname=" & Uri.EscapeDataString(txtGroupName.Text) & "&groupid=" & txtGroupID.Text)
 
             ' Only the exact reply "success" is taken as confirmation of the rename.
             If str = "success" Then
@@ -51,6 +52,7 @@ Public Class frmGroup
                 adoRs.Fields("groupid").Value = Val(txtGroupID.Text)
                 adoRs.Fields("groupname").Value = txtGroupName.Text
                 adoRs.Update()
+                adoRs.Close()
 
                 clrtxt()
                 LoadGrid()
@@ -182,10 +184,11 @@ L0:
             Case 2
                 Dim adoRs As New ADODB.Recordset
                 SetRS(adoRs, "Select * From groups where groupid=" & Val(Grid.CurrentRow.Cells("groupid").Value))
-                If adoRs.EOF Then Exit Sub
+                If adoRs.EOF Then adoRs.Close() : Exit Sub
 
                 txtGroupID.Text = adoRs.Fields("groupid").Value
                 txtGroupName.Text = adoRs.Fields("groupname").Value
+                adoRs.Close()
 
             Case 3
                 If MsgBox("Are You sure to delete this group" & Chr(13) & Grid.CurrentRow.Cells("groupName").Value, vbYesNo + vbQuestion, "Delete group") = vbYes Then

@@ -69,11 +69,12 @@ Public Class frmUsers
 
 
         If Val(txtUserID.Text) = 0 Then
+            If Val(txtBalance.Text) < 0 Then MsgBox("Enter a positive number in balance or leave it blank") : txtBalance.Focus() : Exit Sub
 
             res = GetHttpResponse(vDomain & "/index.php?createnewuser=createnewuser&username=" & txtUserName.Text & "&password=" & txtPassword.Text & _
                                   "&ownerid=" & vUserID & "&adduser=" & IIf(chkAddUsers.Checked, 1, 0) & "&addcontacts=" & IIf(chkAddContacts.Checked, 1, 0) & _
-                                  "&editmsg=" & IIf(chkEditMsg.Checked, 1, 0) & "&fullname=" & txtFullName.Text & "&city=" & txtCity.Text & "&state=" & txtState.Text & _
-                                  "&mobile=" & txtMobile.Text & "&email=" & txtEmail.Text & "&balance=" & txtBalance.Text)
+                                  "&editmsg=" & IIf(chkEditMsg.Checked, 1, 0) & "&fullname=" & Uri.EscapeDataString(txtFullName.Text) & "&city=" & Uri.EscapeDataString(txtCity.Text) & "&state=" & Uri.EscapeDataString(txtState.Text) & _
+                                  "&mobile=" & Uri.EscapeDataString(txtMobile.Text) & "&email=" & Uri.EscapeDataString(txtEmail.Text) & "&balance=" & txtBalance.Text)
 
             If Val(res) > 0 Then
 
@@ -99,6 +100,7 @@ Public Class frmUsers
                 rs.Fields("email").Value = txtEmail.Text
 
                 rs.Update()
+                rs.Close()
 
                 If Val(txtBalance.Text) < 0 Then
                     MsgBox("Enter a positive number in balance or leave it blank")
@@ -126,6 +128,7 @@ Public Class frmUsers
                     rs.Fields("balance").Value = Val(txtBalance.Text)
                     rs.Fields("EntryDate").Value = Now.Date
                     rs.Update()
+                    rs.Close()
 
                     cn.Execute("Update Users Set balance = balance + " & Val(txtBalance.Text) & " Where UserID = " & Val(res))
                     cn.Execute("Update Users Set balance = balance - " & Val(txtBalance.Text) & " Where UserID = " & vUserID)
@@ -155,8 +158,8 @@ Public Class frmUsers
         Else
             res = GetHttpResponse(vDomain & "/index.php?updateuser=updateuser&username=" & txtUserName.Text & "&password=" & txtPassword.Text & _
                                   "&adduser=" & IIf(chkAddUsers.Checked, 1, 0) & "&addcontacts=" & IIf(chkAddContacts.Checked, 1, 0) & _
-                                  "&editmsg=" & IIf(chkEditMsg.Checked, 1, 0) & "&fullname=" & txtFullName.Text & "&city=" & txtCity.Text & "&state=" & txtState.Text & _
-                                  "&mobile=" & txtMobile.Text & "&email=" & txtEmail.Text & "&userid=" & txtUserID.Text)
+                                  "&editmsg=" & IIf(chkEditMsg.Checked, 1, 0) & "&fullname=" & Uri.EscapeDataString(txtFullName.Text) & "&city=" & Uri.EscapeDataString(txtCity.Text) & "&state=" & Uri.EscapeDataString(txtState.Text) & _
+                                  "&mobile=" & Uri.EscapeDataString(txtMobile.Text) & "&email=" & Uri.EscapeDataString(txtEmail.Text) & "&userid=" & txtUserID.Text)
 
             If res = "success" Then
 
@@ -183,6 +186,7 @@ Public Class frmUsers
                 rs.Fields("email").Value = txtEmail.Text
 
                 rs.Update()
+                rs.Close()
 
                 clrtxt()
                 LoadGrid()
@@ -428,7 +432,7 @@ Err1:
 
                 SetRS(rs, "Select * From Users where userid=" & Val(Grid.CurrentRow.Cells("userid").Value))
 
-                If rs.EOF Then Exit Sub
+                If rs.EOF Then rs.Close() : Exit Sub
 
                 txtUserID.Text = rs.Fields("userid").Value
                 txtUserName.Text = rs.Fields("username").Value
@@ -442,6 +446,7 @@ Err1:
                 chkAddContacts.Checked = IIf(rs.Fields("addcontacts").Value = 1, True, False)
                 chkAddUsers.Checked = IIf(rs.Fields("adduser").Value = 1, True, False)
                 chkEditMsg.Checked = IIf(rs.Fields("editmsg").Value = 1, True, False)
+                rs.Close()
             Case 10
 
                 If Not Grid.CurrentRow.Cells("balance").Value = 0 Then
@@ -468,7 +473,7 @@ Err1:
                 Dim res As String
                 res = InputBox("Enter No. of Messages to recharge this user" & Grid.CurrentRow.Cells("username").Value)
 
-                If res Is Nothing Then Exit Sub
+                If res = "" Then Exit Sub
 
                 If IsNumeric(res) = False Then
                     MsgBox("Enter numbers only")
@@ -500,6 +505,7 @@ Err1:
                     rs.Fields("balance").Value = Val(res)
                     rs.Fields("EntryDate").Value = Now.Date
                     rs.Update()
+                    rs.Close()
 
                     cn.Execute("Update Users Set balance = balance + " & Val(res) & " Where UserID = " & Grid.CurrentRow.Cells("userid").Value)
 
@@ -548,12 +554,13 @@ Err1:
 
     Private Sub cmdAssign_Click(sender As Object, e As EventArgs) Handles cmdAssign.Click
         If GetHttpResponse(vDomain & "/index.php?setcampaign=setcampaign&userid=" & txtUserID1.Text & "&campaignid=" _
-                           & cboCampaign.SelectedValue & "&campaignname=" & cboCampaign.Text) = "success" Then
+                           & cboCampaign.SelectedValue & "&campaignname=" & Uri.EscapeDataString(cboCampaign.Text)) = "success" Then
             Dim rs As New ADODB.Recordset
             SetRS(rs, "Select * From users Where userid=" & Val(txtUserID1.Text))
             rs.Fields("campaignid").Value = cboCampaign.SelectedValue
             rs.Fields("campaignname").Value = cboCampaign.Text
             rs.Update()
+            rs.Close()
 
             clrtxt()
             LoadGrid()
@@ -567,12 +574,13 @@ Err1:
 
     Private Sub cmdAssign1_Click(sender As Object, e As EventArgs) Handles cmdAssign1.Click
         If GetHttpResponse(vDomain & "/index.php?setgroup=setgroup&userid=" & txtUserID2.Text & "&groupid=" _
-                           & cboGroup.SelectedValue & "&groupname=" & cboGroup.Text) = "success" Then
+                           & cboGroup.SelectedValue & "&groupname=" & Uri.EscapeDataString(cboGroup.Text)) = "success" Then
             Dim rs As New ADODB.Recordset
             SetRS(rs, "Select * From users Where userid=" & Val(txtUserID2.Text))
             rs.Fields("groupid").Value = cboGroup.SelectedValue
             rs.Fields("groupname").Value = cboGroup.Text
             rs.Update()
+            rs.Close()
 
             clrtxt()
             LoadGrid()

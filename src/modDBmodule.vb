@@ -72,6 +72,8 @@ Module modDBmodule
         ResponseReader = HttpWebRequest.Create(m1).GetResponse
         strumien = New StreamReader(ResponseReader.GetResponseStream())
         GetHttpResponse = strumien.ReadToEnd
+        strumien.Close()
+        ResponseReader.Close()
     End Function
     Sub FillCombo(ByVal Cmb As ComboBox, ByVal Sql As String, ByVal Dmember As String, ByVal Vmember As String, Optional ByVal Constr As String = "")
 
@@ -102,6 +104,7 @@ Module modDBmodule
         SetRS(rsgroupnumbers, "Select Distinct userid, campaignid, groupid, ownerid, senton from sentnumbers")
         Do Until rsgroupnumbers.EOF
             SetRS(rs, "Select contactnos from sentnumbers where userid=" & rsgroupnumbers.Fields("userid").Value & " AND campaignid=" & rsgroupnumbers.Fields("campaignid").Value & " AND ownerid=" & rsgroupnumbers.Fields("ownerid").Value & " AND groupid=" & rsgroupnumbers.Fields("groupid").Value & "  AND senton = #" & rsgroupnumbers.Fields("SentOn").Value & "# AND (Status IS NULL OR Status = 0) ")
+            wanumbers = ""
             If rs.EOF = False Then
                 wanumbers = "["
                 count = 0

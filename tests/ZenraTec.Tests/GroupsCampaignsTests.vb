@@ -16,11 +16,11 @@ Public Class GroupsCampaignsTests
             Assert.Same(f.txtGroupName, f.ActiveControl)
             Assert.Equal(2, Server.Groups.Count)
 
-            f.txtGroupName.Text = "Agents"
+            f.txtGroupName.Text = "Agents & Brokers"
             Click(f.BtnOK)
-            Assert.Equal(1, ServerGroup("Agents")("userid"))
-            Assert.Equal("Agents", Value("Select * From groups Where groupid=3", "groupname"))
-            Assert.Equal({"Agents", "Customers", "Dealers"}, Cells(f.Grid, "groupName"))
+            Assert.Equal(1, ServerGroup("Agents & Brokers")("userid"))
+            Assert.Equal("Agents & Brokers", Value("Select * From groups Where groupid=3", "groupname"))
+            Assert.Equal({"Agents & Brokers", "Customers", "Dealers"}, Cells(f.Grid, "groupName"))
         End Using
     End Sub
 
@@ -29,11 +29,11 @@ Public Class GroupsCampaignsTests
         Using f = OpenGroups()
             ClickCell(f.Grid, "Edit", "Dealers")
             Assert.Equal({"2", "Dealers"}, {f.txtGroupID.Text, f.txtGroupName.Text})
-            f.txtGroupName.Text = "Agents"
+            f.txtGroupName.Text = "R&D"
             Click(f.BtnOK)
-            Assert.Equal(2, ServerGroup("Agents")("groupid"))
-            Assert.Equal("Agents", Value("Select * From groups Where groupid=2", "groupname"))
-            Assert.Equal({"Agents", "Customers"}, Cells(f.Grid, "groupName"))
+            Assert.Equal(2, ServerGroup("R&D")("groupid"))
+            Assert.Equal("R&D", Value("Select * From groups Where groupid=2", "groupname"))
+            Assert.Equal({"Customers", "R&D"}, Cells(f.Grid, "groupName"))
             Assert.Equal("", f.txtGroupID.Text)
         End Using
     End Sub

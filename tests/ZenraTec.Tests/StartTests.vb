@@ -27,6 +27,7 @@ Public Class StartTests
         cn.Execute("Insert Into sentnumbers (userid,campaignid,groupid,ownerid,senton,contactnos) Values (1,1,1,1,#12/15/2026#,'919800000010')")
         cn.Execute("Insert Into sentnumbers (userid,campaignid,groupid,ownerid,senton,contactnos,status) Values (1,1,1,1,#12/15/2026#,'919800000011',0)")
         cn.Execute("Insert Into sentnumbers (userid,campaignid,groupid,ownerid,senton,contactnos) Values (1,1,2,1,#12/15/2026#,'919800000020')")
+        cn.Execute("Insert Into sentnumbers (userid,campaignid,groupid,ownerid,senton,contactnos,status) Values (1,1,3,1,#12/15/2026#,'919800000030',1)")
         SendReport()
         Assert.Equal(2, Server.Reports.Count)
         Assert.Equal("[""919800000010"",""919800000011""]", Server.Reports(0)("n"))

@@ -28,7 +28,10 @@ Public Class UsersTests
     Public Sub CreatesASubUserAndRechargesIt()
         Using f = OpenUsers()
             Fill(f, "sunil", "pass1", "30")
+            f.txtFullName.Text = "Sunil & Sons"
+            f.txtCity.Text = "Thane #2"
             Assert.Empty(Answering(Sub() Click(f.BtnOK)))
+            Assert.Equal({"Sunil & Sons", "Thane #2", "9800000009"}, {CStr(ServerUser("sunil")("fullname")), CStr(ServerUser("sunil")("city")), CStr(ServerUser("sunil")("mobile"))})
             Assert.Equal(30.0, Val(ServerUser("sunil")("balance")))
             Assert.Equal(970.0, Val(ServerUser("owner")("balance")))
             Assert.Equal(30.0, Value("Select * From users Where username='sunil'", "balance"))
@@ -58,7 +61,8 @@ Public Class UsersTests
 
             Fill(f, "sunil", "pass1", "-5")
             Assert.Equal({"Enter a positive number in balance or leave it blank"}, Answering(Sub() Click(f.BtnOK)))
-            Assert.Equal(0.0, Val(ServerUser("sunil")("balance")))
+            Assert.Null(ServerUser("sunil"))
+            Assert.Equal("sunil", f.txtUserName.Text)
 
             Fill(f, "kiran", "pass1", "1500")
             Dim shortage As String = Answering(Sub() Click(f.BtnOK)).Single()
@@ -77,12 +81,12 @@ Public Class UsersTests
             Assert.Equal({"2", "ravi", "Mumbai", "50"}, {f.txtUserID.Text, f.txtUserName.Text, f.txtCity.Text, f.txtBalance.Text})
             Assert.True(f.chkAddContacts.Checked)
             Assert.False(f.chkAddUsers.Checked)
-            f.txtCity.Text = "Goa"
+            f.txtCity.Text = "Goa & Daman"
             f.chkAddUsers.Checked = True
             Assert.Empty(Answering(Sub() Click(f.BtnOK)))
-            Assert.Equal({"Goa", "1"}, {CStr(ServerUser("ravi")("city")), ServerUser("ravi")("adduser").ToString()})
-            Assert.Equal("Goa", Value("Select * From users Where userid=2", "city"))
-            Assert.Equal("Goa", Cells(f.Grid, "City")(1))
+            Assert.Equal({"Goa & Daman", "1"}, {CStr(ServerUser("ravi")("city")), ServerUser("ravi")("adduser").ToString()})
+            Assert.Equal("Goa & Daman", Value("Select * From users Where userid=2", "city"))
+            Assert.Equal("Goa & Daman", Cells(f.Grid, "City")(1))
         End Using
     End Sub
 
@@ -120,23 +124,26 @@ Public Class UsersTests
 
     <Fact>
     Public Sub AssignsACampaignAndAGroup()
-        Using f = OpenUsers()
+        SignInOwner()
+        cn.Execute("Update campaign Set campaignname='Diwali Sale & Offers' Where campaignid=2")
+        cn.Execute("Update groups Set groupname='Dealers & Agents' Where groupid=2")
+        Using f = Shown(Of frmUsers)()
             ClickCell(f.Grid, "Campaignid", "meena")
             Assert.True(f.fraCampaign.Visible)
             f.cboCampaign.SelectedIndex = 0
             Click(f.cmdAssign)
             Assert.False(f.fraCampaign.Visible)
-            Assert.Equal({"2", "Diwali Sale"}, {ServerUser("meena")("campaignid").ToString(), CStr(ServerUser("meena")("campaignname"))})
-            Assert.Equal("Diwali Sale", Value("Select * From users Where userid=3", "campaignname"))
+            Assert.Equal({"2", "Diwali Sale & Offers"}, {ServerUser("meena")("campaignid").ToString(), CStr(ServerUser("meena")("campaignname"))})
+            Assert.Equal("Diwali Sale & Offers", Value("Select * From users Where userid=3", "campaignname"))
 
             ClickCell(f.Grid, "groupid", "meena")
             Assert.True(f.fraGroup.Visible)
             f.cboGroup.SelectedIndex = 1
             Click(f.cmdAssign1)
             Assert.False(f.fraGroup.Visible)
-            Assert.Equal({"2", "Dealers"}, {ServerUser("meena")("groupid").ToString(), CStr(ServerUser("meena")("groupname"))})
+            Assert.Equal({"2", "Dealers & Agents"}, {ServerUser("meena")("groupid").ToString(), CStr(ServerUser("meena")("groupname"))})
             Assert.Equal(2L, Value("Select * From users Where userid=3", "groupid"))
-            Assert.Equal({"Dealers", "Dealers"}, Cells(f.Grid, "groupname"))
+            Assert.Equal({"Dealers & Agents", "Dealers"}, Cells(f.Grid, "groupname"))
         End Using
     End Sub
 
