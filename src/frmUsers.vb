@@ -102,13 +102,7 @@ Public Class frmUsers
                 rs.Update()
                 rs.Close()
 
-                If Val(txtBalance.Text) < 0 Then
-                    MsgBox("Enter a positive number in balance or leave it blank")
-                    clrtxt()
-                    LoadGrid()
-                    Exit Sub
-
-                ElseIf Val(txtBalance.Text) = 0 Then
+                If Val(txtBalance.Text) = 0 Then
                     clrtxt()
                     LoadGrid()
                     Exit Sub
