@@ -1,6 +1,5 @@
 Imports ADODB
 Imports System.Web
-Imports WebDriver
 
 
 Public Class frmUsers

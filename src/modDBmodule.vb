@@ -5,8 +5,6 @@ Imports System.Net
 Imports System.Web.Script
 Imports System.Web.Script.Serialization
 Imports System.Data.OleDb
-Imports OpenQA.Selenium.Chrome
-Imports OpenQA.Selenium
 
 Module modDBmodule
     Public vUserName As String
@@ -66,14 +64,12 @@ Module modDBmodule
         Return full
     End Function
 
-    Public Function GetHttpResponse(ByVal m1 As String)
-        Dim strumien As StreamReader
-        Dim ResponseReader As HttpWebResponse = Nothing
-        ResponseReader = HttpWebRequest.Create(m1).GetResponse
-        strumien = New StreamReader(ResponseReader.GetResponseStream())
-        GetHttpResponse = strumien.ReadToEnd
-        strumien.Close()
-        ResponseReader.Close()
+    Public Function GetHttpResponse(ByVal url As String)
+        Dim response As HttpWebResponse = HttpWebRequest.Create(url).GetResponse
+        Dim reader As New StreamReader(response.GetResponseStream())
+        GetHttpResponse = reader.ReadToEnd
+        reader.Close()
+        response.Close()
     End Function
     Sub FillCombo(ByVal Cmb As ComboBox, ByVal Sql As String, ByVal Dmember As String, ByVal Vmember As String, Optional ByVal Constr As String = "")
 
@@ -233,15 +229,15 @@ Module modDBmodule
     End Sub
     Public Sub checkCampaign()
         Dim rs As New ADODB.Recordset
-        Dim m1, mm2, mm3 As String
+        Dim file1, file2, file3 As String
         If vcampaignid = 0 Then Exit Sub
         OpenDB()
         SetRS(rs, "Select * From Printing Where N3 = " & vUserID & " AND N4 = " & vcampaignid)
         If rs.EOF Then
-            Dim msg, A1, a2, a3 As String
+            Dim msg, a1, a2, a3 As String
 
             msg = ""
-            A1 = ""
+            a1 = ""
             a2 = ""
             a3 = ""
             Dim d As String = GetHttpResponse(vDomain & "/index.php?fetch=campaigndetails&campaignid=" & vcampaignid)
@@ -249,7 +245,7 @@ Module modDBmodule
                 Dim o As Object = New JavaScriptSerializer().Deserialize(Of List(Of Object))(d)
                 For Each str As Object In o
                     msg = str("msg").ToString()
-                    A1 = IIf(IsDBNull(str("a1")), "", str("a1"))
+                    a1 = IIf(IsDBNull(str("a1")), "", str("a1"))
                     a2 = IIf(IsDBNull(str("a2")), "", str("a2"))
                     a3 = IIf(IsDBNull(str("a3")), "", str("a3"))
                 Next
@@ -260,21 +256,21 @@ Module modDBmodule
             If Not System.IO.Directory.Exists(dir1) Then
                 System.IO.Directory.CreateDirectory(dir1)
             End If
-            m1 = ""
-            mm2 = ""
-            mm3 = ""
+            file1 = ""
+            file2 = ""
+            file3 = ""
 
-            If A1 <> "" Then
-                m1 = "a_" & vcampaignid & "_1_" & Mid(A1, Len(A1) - 5)
-                If Not (System.IO.File.Exists(CampaignFilePath(dir1, m1))) Then My.Computer.Network.DownloadFile(A1, CampaignFilePath(dir1, m1))
+            If a1 <> "" Then
+                file1 = "a_" & vcampaignid & "_1_" & Mid(a1, Len(a1) - 5)
+                If Not (System.IO.File.Exists(CampaignFilePath(dir1, file1))) Then My.Computer.Network.DownloadFile(a1, CampaignFilePath(dir1, file1))
             End If
             If a2 <> "" Then
-                mm2 = "b_" & vcampaignid & "_2_" & Mid(a2, Len(a2) - 5)
-                If Not (System.IO.File.Exists(CampaignFilePath(dir1, mm2))) Then My.Computer.Network.DownloadFile(a2, CampaignFilePath(dir1, mm2))
+                file2 = "b_" & vcampaignid & "_2_" & Mid(a2, Len(a2) - 5)
+                If Not (System.IO.File.Exists(CampaignFilePath(dir1, file2))) Then My.Computer.Network.DownloadFile(a2, CampaignFilePath(dir1, file2))
             End If
             If a3 <> "" Then
-                mm3 = "c_" & vcampaignid & "_3_" & Mid(a3, Len(a3) - 5)
-                If Not (System.IO.File.Exists(CampaignFilePath(dir1, mm3))) Then My.Computer.Network.DownloadFile(a3, CampaignFilePath(dir1, mm3))
+                file3 = "c_" & vcampaignid & "_3_" & Mid(a3, Len(a3) - 5)
+                If Not (System.IO.File.Exists(CampaignFilePath(dir1, file3))) Then My.Computer.Network.DownloadFile(a3, CampaignFilePath(dir1, file3))
             End If
 
             cn.Execute("Delete from Printing")
@@ -284,17 +280,17 @@ Module modDBmodule
             rs.Fields("M1").Value = msg
             rs.Fields("N3").Value = vUserID
             rs.Fields("N4").Value = vcampaignid
-            If m1 <> "" Then
-                rs.Fields("m3").Value = m1
-                rs.Fields("M2").Value = Application.StartupPath & "\campaigns\" & m1
+            If file1 <> "" Then
+                rs.Fields("m3").Value = file1
+                rs.Fields("M2").Value = Application.StartupPath & "\campaigns\" & file1
             End If
-            If mm2 <> "" Then
-                rs.Fields("m9").Value = mm2
-                rs.Fields("M8").Value = Application.StartupPath & "\campaigns\" & mm2
+            If file2 <> "" Then
+                rs.Fields("m9").Value = file2
+                rs.Fields("M8").Value = Application.StartupPath & "\campaigns\" & file2
             End If
-            If mm3 <> "" Then
-                rs.Fields("m11").Value = mm3
-                rs.Fields("M10").Value = Application.StartupPath & "\campaigns\" & mm3
+            If file3 <> "" Then
+                rs.Fields("m11").Value = file3
+                rs.Fields("M10").Value = Application.StartupPath & "\campaigns\" & file3
             End If
             rs.Update()
         End If
