@@ -25,7 +25,7 @@ Public Class frmCampaign
 
     Private Sub SetGrid()
 
-        On Error GoTo L0
+        On Error GoTo Err1
         With Grid
             .Columns.Clear()
 
@@ -63,7 +63,7 @@ Public Class frmCampaign
 
         End With
         Exit Sub
-L0:
+Err1:
         MsgBox(Err.Number & Chr(13) & Err.Description)
 
     End Sub

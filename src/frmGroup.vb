@@ -74,7 +74,7 @@ Public Class frmGroup
     ''' SetGrid must run before LoadGrid, which writes cells by the column names groupName and
     ''' groupID that SetGrid creates.
     ''' </summary>
-    Private Sub frmgroups_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmGroup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         OpenDB()
         SetGrid()
@@ -103,7 +103,7 @@ Public Class frmGroup
 
         ' Any error while building the columns shows its number and description and leaves the
         ' grid only partly set up.
-        On Error GoTo L0
+        On Error GoTo Err1
         With Grid
             .Columns.Clear()
 
@@ -164,13 +164,13 @@ Public Class frmGroup
 
         End With
         Exit Sub
-L0:
+Err1:
         MsgBox(Err.Number & Chr(13) & Err.Description)
 
     End Sub
 
 
-    Private Sub Label9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClose.Click
+    Private Sub lblClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClose.Click
         Me.Close()
     End Sub
 
@@ -192,7 +192,7 @@ L0:
 
             Case 3
                 If MsgBox("Are You sure to delete this group" & Chr(13) & Grid.CurrentRow.Cells("groupName").Value, vbYesNo + vbQuestion, "Delete group") = vbYes Then
-                    Dim str As Object = GetHttpResponse(vDomain & "/index.php?delgroup=delgroup&groupid=" & Grid.CurrentRow.Cells("groupid").Value)
+                    Dim str As String = GetHttpResponse(vDomain & "/index.php?delgroup=delgroup&groupid=" & Grid.CurrentRow.Cells("groupid").Value)
                     If str = "success" Then
                         cn.Execute("Delete From groups Where groupID = " & Grid.CurrentRow.Cells("groupid").Value)
                         Grid.Rows.RemoveAt(e.RowIndex)
@@ -205,7 +205,7 @@ L0:
     ''' <summary>
     ''' KeyPreview is on, so Enter in any control on the form moves focus to the next control.
     ''' </summary>
-    Private Sub frmgroups_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmGroup_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
             Case Keys.Enter
                 SendKeys.Send("{Tab}")

@@ -219,9 +219,9 @@ Public Class frmUsers
             row.Cells("UserID").Value = rsUsers.Fields("UserID").Value
             row.Cells("ownerid").Value = rsUsers.Fields("ownerid").Value
             row.Cells("Balance").Value = rsUsers.Fields("Balance").Value
-            row.Cells("adduser").Value = IIf(rsUsers.Fields("adduser").Value = 1, True, False)
-            row.Cells("addcontacts").Value = IIf(rsUsers.Fields("addcontacts").Value = 1, True, False)
-            row.Cells("editmsg").Value = IIf(rsUsers.Fields("editmsg").Value = 1, True, False)
+            row.Cells("adduser").Value = (rsUsers.Fields("adduser").Value = 1)
+            row.Cells("addcontacts").Value = (rsUsers.Fields("addcontacts").Value = 1)
+            row.Cells("editmsg").Value = (rsUsers.Fields("editmsg").Value = 1)
             row.Cells("campaignname").Value = rsUsers.Fields("campaignname").Value
             row.Cells("groupname").Value = rsUsers.Fields("groupname").Value
 
@@ -413,7 +413,7 @@ Err1:
 
     End Sub
 
-    Private Sub Label9_Click(sender As Object, e As EventArgs) Handles lblClose.Click
+    Private Sub lblClose_Click(sender As Object, e As EventArgs) Handles lblClose.Click
         Me.Close()
     End Sub
 
@@ -436,9 +436,9 @@ Err1:
                 txtState.Text = rs.Fields("State").Value
                 txtMobile.Text = rs.Fields("Mobile").Value
                 txtEmail.Text = rs.Fields("Email").Value
-                chkAddContacts.Checked = IIf(rs.Fields("addcontacts").Value = 1, True, False)
-                chkAddUsers.Checked = IIf(rs.Fields("adduser").Value = 1, True, False)
-                chkEditMsg.Checked = IIf(rs.Fields("editmsg").Value = 1, True, False)
+                chkAddContacts.Checked = (rs.Fields("addcontacts").Value = 1)
+                chkAddUsers.Checked = (rs.Fields("adduser").Value = 1)
+                chkEditMsg.Checked = (rs.Fields("editmsg").Value = 1)
                 rs.Close()
             Case 10
 
@@ -540,7 +540,7 @@ Err1:
 
     End Sub
 
-    Private Sub Label10_Click(sender As Object, e As EventArgs) Handles lblClose1.Click
+    Private Sub lblClose1_Click(sender As Object, e As EventArgs) Handles lblClose1.Click
         fraCampaign.Visible = False
     End Sub
 
@@ -645,7 +645,7 @@ Err1:
         End If
     End Sub
 
-    Private Sub Label10_Click_1(sender As Object, e As EventArgs) Handles Label10.Click
+    Private Sub Label10_Click(sender As Object, e As EventArgs) Handles Label10.Click
         RefreshUsers()
         LoadGrid()
     End Sub
